@@ -7,6 +7,7 @@ Imports System.Web.UI.WebControls
 Namespace ASP
     Public Class ns_vitals_aspx
         Inherits NS_Vitals
+        Implements System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' Shared state, set once by the constructor and read by every instance afterwards.
