@@ -23,7 +23,12 @@ fi
 [ -d src/Scripts/node_modules ] || npm ci --prefix src/Scripts --no-audit --no-fund
 
 pids=()
-stop() { for ((i = ${#pids[@]} - 1; i >= 0; i--)); do kill "${pids[i]}" 2>/dev/null || true; done; }
+stop() {
+    for ((i = ${#pids[@]} - 1; i >= 0; i--)); do
+        kill "${pids[i]}" 2>/dev/null || continue
+        while kill -0 "${pids[i]}" 2>/dev/null; do sleep 0.2; done
+    done
+}
 trap stop EXIT
 trap 'exit 143' TERM INT
 

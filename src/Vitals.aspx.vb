@@ -508,6 +508,7 @@ Public Class NS_Vitals
                     CType(ctrl.FindControl("txtAbdominalGirth"), HtmlInputText).Value = IIf(dtVital(0)("AbdomGirth") = 0, "", dtVital(0)("AbdomGirth"))
                     CType(ctrl.FindControl("txtPaO2"), HtmlInputText).Value = IIf(dtVital(0)("PaO2") = 0, "", dtVital(0)("PaO2"))
                     CType(ctrl.FindControl("txtGSCscore"), HtmlInputText).Value = IIf(dtVital(0)("GSCscore") = 0, "", dtVital(0)("GSCscore"))
+                    CType(ctrl.FindControl("chkBowelWash"), HtmlInputCheckBox).Checked = CBool(IIf(dtVital(0)("BowelWash") = "Y", True, False))
 
                     ctrl = Nothing
                 End If

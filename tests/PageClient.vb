@@ -53,7 +53,9 @@ Public Class PageClient
             Dim name As String = Regex.Match(input.Value, "\sname=""([^""]*)""").Groups(1).Value
             Dim type As String = Regex.Match(input.Value, "\stype=""([^""]*)""").Groups(1).Value
             If name = "" OrElse type = "image" OrElse type = "button" OrElse (type = "checkbox" AndAlso Not input.Value.Contains("checked")) Then Continue For
-            Fields(name) = WebUtility.HtmlDecode(Regex.Match(input.Value, "\svalue=""([^""]*)""").Groups(1).Value)
+            Dim value As Match = Regex.Match(input.Value, "\svalue=""([^""]*)""")
+            ' A browser posts a checked box that has no value as "on".
+            Fields(name) = If(value.Success, WebUtility.HtmlDecode(value.Groups(1).Value), If(type = "checkbox", "on", ""))
         Next
         Return Me
     End Function

@@ -10,11 +10,12 @@ Imports Xunit
 Public Class VitalsPageTests
 
     Private Const Adult As String = "IpNo=IP0001&DoCode=D001"
+    Private Shared ReadOnly EnUs As CultureInfo = CultureInfo.GetCultureInfo("en-US")
 
     <Fact>
     Public Sub OpenListsEntriesNewestFirstWithRanges()
         Dim page As PageClient = New PageClient().Open(Adult)
-        Dim dates As List(Of Date) = page.RowDates("rptVitals1").Select(Function(d) Date.ParseExact(d, "dd/MM/yyyy hh:mm tt", CultureInfo.GetCultureInfo("en-US"))).ToList()
+        Dim dates As List(Of Date) = page.RowDates("rptVitals1").Select(Function(d) Date.ParseExact(d, "dd/MM/yyyy hh:mm tt", EnUs)).ToList()
         Assert.True(dates.Count >= 3)
         Assert.Equal(dates.OrderByDescending(Function(d) d), dates)
         Assert.Contains("By Anita Joseph", page.Html)
@@ -24,6 +25,18 @@ Public Class VitalsPageTests
         Assert.Equal(dates.Where(Function(d) d >= Date.Now.AddHours(-24)).Count(), Regex.Matches(page.Html, "rptVitals1\$ctl\d+\$imgEdit").Count)
         ' Ranges follow the inpatient's age band: IP0002 is a newborn.
         Assert.Equal("120", New PageClient().Open("IpNo=IP0002&DoCode=D001").Attribute("txtPulse", "data-min"))
+    End Sub
+
+    <Fact>
+    Public Sub ListsOnlyTheTenNewestEntries()
+        PageClient.Sql("INSERT INTO ip_vitals (ip_no, vtd_date, us_code, pulse, data_from) SELECT 'IP0002', localtimestamp - n * interval '1 day', 'N002', 130, 'TEST' FROM generate_series(3, 12) n")
+        Try
+            Dim dates As List(Of String) = New PageClient().Open("IpNo=IP0002&DoCode=D001").RowDates("rptVitals1")
+            Assert.Equal(10, dates.Count)
+            Assert.True(Date.ParseExact(dates(0), "dd/MM/yyyy hh:mm tt", EnUs) > Date.Now.AddDays(-2))
+        Finally
+            PageClient.Sql("DELETE FROM ip_vitals WHERE data_from = 'TEST'")
+        End Try
     End Sub
 
     <Fact>
@@ -40,14 +53,17 @@ Public Class VitalsPageTests
     <Fact>
     Public Sub EditRowThenSaveChangesThatEntry()
         Dim page As PageClient = New PageClient().Open(Adult)
+        page.Post("btSave", "txtPulse", "95", "chkBowelWash", "on")
         Dim dates As List(Of String) = page.RowDates("rptVitals1")
         page.Post("", "rptVitals1$ctl01$imgEdit.x", "4", "rptVitals1$ctl01$imgEdit.y", "4")
-        Assert.Equal("Edit", page.Fields("hidMode"))
-        Assert.NotEqual("", page.Attribute("txtPulse", "value"))
+        Assert.Equal("95", page.Attribute("txtPulse", "value"))
         page.Post("btSave", "txtPulse", "66")
         Assert.Contains("ShowSuccess();", page.Html)
         Assert.Equal(dates, page.RowDates("rptVitals1"))
         Assert.Contains(">" & vbCrLf & "                                        66" & vbCrLf, NewestRow(page.Html, "rptVitals1"))
+        ' The entry's other measures stay as they were: it is still listed with its bowel wash.
+        Assert.Equal(dates(0), page.RowDates("rptVitals2")(0))
+        Assert.Contains("checked=""checked""", NewestRow(page.Html, "rptVitals2"))
     End Sub
 
     <Fact>
@@ -77,7 +93,7 @@ Public Class VitalsPageTests
             Dim pair() As String = field.Split("="c)
             values.Add(pair(0))
             ' A number of hours stands for the date that many hours from now.
-            values.Add(If(pair(1).StartsWith("-"), Date.Now.AddHours(Val(pair(1))).ToString("dd/MM/yyyy hh:mm tt", CultureInfo.GetCultureInfo("en-US")), pair(1)))
+            values.Add(If(pair(1).StartsWith("-"), Date.Now.AddHours(Val(pair(1))).ToString("dd/MM/yyyy hh:mm tt", EnUs), pair(1)))
         Next
         page.Post("btSave", values.ToArray())
         Assert.Contains(message, page.Html)
@@ -90,7 +106,7 @@ Public Class VitalsPageTests
         Dim page As PageClient = New PageClient().Open(Adult & "&SaveFrom=DT")
         Assert.Single(page.RowDates("rptVitals1"))
         Assert.Single(page.RowDates("rptVitals2"))
-        Assert.DoesNotContain("btnChart", page.Html)
+        Assert.DoesNotContain("id=""btnChart""", page.Html)
     End Sub
 
     <Fact>
