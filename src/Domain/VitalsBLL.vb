@@ -11,7 +11,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         ''' The row of normal ranges for the patient's age band ("IP": the inpatient ipNo, aged from the
         ''' date of birth). Temperatures are in the unit of the hospital setting DefaultUnitOfTemp.
         ''' </summary>
-        Public Function GetVitalsRange(ByVal ipNo As String, ByVal ptNo As String, ByVal visitNo As String, ByVal gender As String, ByVal patType As String) As DataTable
+        Public Function GetVitalsRange(ByVal ipNo As String, ByVal ptNo As String, ByVal visitNo As String, ByVal opNo As String, ByVal patType As String) As DataTable
             Return _db.GetDataTable("SELECT r.* FROM vital_range r JOIN inpatient p ON current_date - p.dob BETWEEN r.age_from_days AND r.age_to_days " &
                 "WHERE p.ip_no = @ipNo ORDER BY r.age_from_days LIMIT 1", New NpgsqlParameter("ipNo", ipNo))
         End Function
