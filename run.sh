@@ -48,7 +48,7 @@ fi
 dotnet build src/App.vbproj -nologo -v q
 
 rm -f "$run/fcgi.sock"
-MONO_IOMAP=all fastcgi-mono-server4 /applications=/:"$root/src" /socket=unix /filename="$run/fcgi.sock" >"$run/mono.log" 2>&1 &
+fastcgi-mono-server4 /applications=/:"$root/src" /socket=unix /filename="$run/fcgi.sock" >"$run/mono.log" 2>&1 &
 pids+=($!)
 cat >"$run/nginx.conf" <<CONF
 user root;

@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
-# Builds and runs the tests against the page as served (over HTTP, and in headless Chromium): starts run.sh on a database recreated from
-# src/App_Data/Vitals.sql (so the database "vitals" is reset to its seed rows), runs the tests, then
-# stops the server by its PID. PORT (default 8080) is the port it serves on.
+# Builds and runs the tests against the page as served, over HTTP and in headless Chromium: starts
+# run.sh on a database recreated from src/App_Data/Vitals.sql (so the database "vitals" is reset to
+# its seed rows), runs the tests, then stops the server by its PID. PORT (8080 unless set) is its port.
 set -euo pipefail
 cd "$(dirname "$0")"
 export PORT=${PORT:-8080} VITALS_URL="http://127.0.0.1:${PORT:-8080}/"
