@@ -67,8 +67,10 @@ Public Class NS_Vitals
                     Dim dv As DataRow() = dtScreen.Select(str, "VTD_DATE desc")
                     Dim dtScreen1 As DataTable = dtScreen.Clone
                     Dim dr As DataRow = dtScreen1.NewRow
-                    dr.ItemArray = dv(0).ItemArray
-                    dtScreen1.Rows.Add(dr)
+                    If dv.Length > 0 Then
+                        dr.ItemArray = dv(0).ItemArray
+                        dtScreen1.Rows.Add(dr)
+                    End If
 
                     rptVitals1.DataSource = dtScreen1
                     rptVitals1.DataBind()
@@ -397,6 +399,7 @@ Public Class NS_Vitals
 
         Catch ex As Exception
             objGenFunc.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
+            RunScript("ShowError('Warning','" & System.Web.HttpUtility.JavaScriptStringEncode(ex.Message) & "');")
         End Try
     End Sub
 
@@ -512,6 +515,7 @@ Public Class NS_Vitals
 
                     ctrl = Nothing
                 End If
+                If dtVital.Length = 0 Then Exit Sub
                 Dim dat As Date = CType(dtVital(0)("VTD_DATE"), Date)
 
                 RunScript("  loadDateVital();")
@@ -655,7 +659,7 @@ Public Class NS_Vitals
 
     End Sub
 
-    <WebMethod()> _
+    <WebMethod(EnableSession:=True)> _
     Public Shared Function TprChart(ByVal paramData As Dictionary(Of String, String)) As String
         Dim ipBLL As New IPVitalSignsBLL
         Dim dtscreen As New DataTable
@@ -680,6 +684,7 @@ Public Class NS_Vitals
         Dim toDate As Date
         Dim fromDate As Date
         Dim whr As String = ""
+        objGenFun.CheckSession()
         dtscreen = ipBLL.GetDataForNursingStationVitals(paramData("IpNO"), 10, paramData("Callfrom"))
         objGenFun.ConvertToDate(paramData("FromDate"), toDate, "dd/MM/yyyy")
         objGenFun.ConvertToDate(paramData("ToDate"), fromDate, "dd/MM/yyyy")

@@ -29,10 +29,13 @@ Public Class VitalsPageTests
 
     <Fact>
     Public Sub ListsOnlyTheTenNewestEntries()
-        PageClient.Sql("INSERT INTO ip_vitals (ip_no, vtd_date, us_code, pulse, data_from) SELECT 'IP0002', localtimestamp - n * interval '1 day', 'N002', 130, 'TEST' FROM generate_series(3, 12) n")
+        ' Entered by a user that usermaster does not name: the rows are listed without a name.
+        PageClient.Sql("INSERT INTO ip_vitals (ip_no, vtd_date, us_code, pulse, pco2, data_from) SELECT 'IP0002', localtimestamp - n * interval '1 day', 'D009', 130, 40, 'TEST' FROM generate_series(3, 12) n")
         Try
-            Dim dates As List(Of String) = New PageClient().Open("IpNo=IP0002&DoCode=D001").RowDates("rptVitals1")
+            Dim page As PageClient = New PageClient().Open("IpNo=IP0002&DoCode=D001")
+            Dim dates As List(Of String) = page.RowDates("rptVitals1")
             Assert.Equal(10, dates.Count)
+            Assert.Equal(dates.Last(), page.RowDates("rptVitals2").Last())
             Assert.True(Date.ParseExact(dates(0), "dd/MM/yyyy hh:mm tt", EnUs) > Date.Now.AddDays(-2))
         Finally
             PageClient.Sql("DELETE FROM ip_vitals WHERE data_from = 'TEST'")
@@ -76,6 +79,8 @@ Public Class VitalsPageTests
         Assert.Contains("seriesName='Pulse(/min)'", xml)
         Assert.DoesNotContain("Respiration", xml)
         Assert.Equal("", Chart("01/01/2000", "01/01/2000"))
+        ' A call from a session that is not signed in gets nothing.
+        Assert.Null(Chart("01/01/2000", today, False))
     End Sub
 
     <Theory>
@@ -84,7 +89,7 @@ Public Class VitalsPageTests
     <InlineData("DBP Value cannot be blank", "txtSbp=120")>
     <InlineData("Enter valid data", "txtPulse=900,hidAlert=Y")>
     <InlineData("Vital entry is blocked for selected date", "txtPulse=80,chkDateChange1=on,txtDate1=-72")>
-    <InlineData("$('#rptVitals1_chkDateChange1').prop('checked', true);", "txtPulse=80,chkDateChange1=on,txtDate1=2026-01-01")>
+    <InlineData("Please check the date format", "txtPulse=80,chkDateChange1=on,txtDate1=2026-01-01")>
     Public Sub SaveRefusesWithItsMessage(ByVal message As String, ByVal fields As String)
         Dim page As PageClient = New PageClient().Open(Adult)
         Dim dates As List(Of String) = page.RowDates("rptVitals1")
@@ -107,6 +112,13 @@ Public Class VitalsPageTests
         Assert.Single(page.RowDates("rptVitals1"))
         Assert.Single(page.RowDates("rptVitals2"))
         Assert.DoesNotContain("id=""btnChart""", page.Html)
+        ' An inpatient whose entries have none of the measures that the screen lists still gets the entry rows.
+        PageClient.Sql("INSERT INTO inpatient VALUES ('IP0003', 'TEST', DATE '1980-01-01', localtimestamp); INSERT INTO ip_vitals (ip_no, vtd_date, us_code, fio2, data_from) VALUES ('IP0003', localtimestamp, 'N001', 30, 'TEST')")
+        Try
+            Assert.Equal("36.1", New PageClient().Open("IpNo=IP0003&DoCode=D001&SaveFrom=DT").Attribute("txtTemp", "data-min"))
+        Finally
+            PageClient.Sql("DELETE FROM ip_vitals WHERE ip_no = 'IP0003'; DELETE FROM inpatient WHERE ip_no = 'IP0003'")
+        End Try
     End Sub
 
     <Fact>
@@ -139,12 +151,15 @@ Public Class VitalsPageTests
         Return Regex.Match(html, "<tr id=""" & repeater & "_ctl01_trvital_0""[\s\S]*?(?=<tr id=|</tbody>)").Value
     End Function
 
-    Private Shared Function Chart(ByVal fromDate As String, ByVal toDate As String) As String
+    Private Shared Function Chart(ByVal fromDate As String, ByVal toDate As String, Optional ByVal signedIn As Boolean = True) As String
         Dim json As String = "{""paramData"":{""IpNO"":""IP0001"",""Callfrom"":""N"",""FromDate"":""" & fromDate & """,""ToDate"":""" & toDate & """," &
             """Temp"":""True"",""Pulse"":""True"",""Resp"":""False"",""SBP"":""False"",""DBP"":""False"",""Spo2"":""False"",""PCO2"":""False""," &
             """ETCO2"":""False"",""HCO2"":""False"",""CVP"":""False"",""Ph"":""False"",""FHS"":""False"",""RBS"":""False""}}"
-        Using http As New HttpClient
+        Using http As New HttpClient(New HttpClientHandler With {.CookieContainer = New Net.CookieContainer})
+            ' Opening the page signs its session in.
+            If signedIn Then http.GetAsync(PageClient.BaseUrl & "NS/Vitals.aspx?" & Adult).Result.EnsureSuccessStatusCode()
             Dim response As String = http.PostAsync(PageClient.BaseUrl & "NS/Vitals.aspx/TprChart", New StringContent(json, Encoding.UTF8, "application/json")).Result.EnsureSuccessStatusCode().Content.ReadAsStringAsync().Result
+            If response = "" Then Return Nothing
             Return CStr(New System.Web.Script.Serialization.JavaScriptSerializer().DeserializeObject(response)("d"))
         End Using
     End Function

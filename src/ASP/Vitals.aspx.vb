@@ -813,7 +813,7 @@ Namespace ASP
             Dim target As DataBoundLiteralControl = CType(sender, DataBoundLiteralControl)
             Dim container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             ' The stored name is shown in proper case, so "NURSE ONE" reads "By Nurse One".
-            target.SetDataBoundString(0, Convert.ToString(IIf(IsDBNull(container.DataItem("USERNAME")), "", "By " & StrConv(container.DataItem("USERNAME"), VbStrConv.ProperCase)), CultureInfo.CurrentCulture))
+            target.SetDataBoundString(0, Convert.ToString(If(IsDBNull(container.DataItem("USERNAME")), "", "By " & StrConv(container.DataItem("USERNAME"), VbStrConv.ProperCase)), CultureInfo.CurrentCulture))
         End Sub
 
         <DebuggerNonUserCode()> _
@@ -1649,7 +1649,7 @@ Namespace ASP
             Dim container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             ' Same "By" text and proper casing as the first table's user cell, so both tables show
             ' the entering user identically.
-            target.SetDataBoundString(0, Convert.ToString(IIf(IsDBNull(container.DataItem("USERNAME")), "", "By " & StrConv(container.DataItem("USERNAME"), VbStrConv.ProperCase)), CultureInfo.CurrentCulture))
+            target.SetDataBoundString(0, Convert.ToString(If(IsDBNull(container.DataItem("USERNAME")), "", "By " & StrConv(container.DataItem("USERNAME"), VbStrConv.ProperCase)), CultureInfo.CurrentCulture))
         End Sub
 
         <DebuggerNonUserCode()> _

@@ -41,12 +41,12 @@ CREATE TABLE vital_range (
     vnn_abdomgirth_norm_max float8 NOT NULL
 );
 
--- The vitals entries; a measure of 0 is one not recorded.
+-- The vitals entries; a measure of 0 is one not recorded. us_code may name no usermaster row.
 CREATE TABLE ip_vitals (
     vt_slno     serial PRIMARY KEY,
     ip_no       varchar(20) NOT NULL REFERENCES inpatient,
     vtd_date    timestamp NOT NULL,
-    us_code     varchar(10) NOT NULL REFERENCES usermaster,
+    us_code     varchar(10) NOT NULL,
     ho_code     varchar(10),
     do_code     varchar(10),
     data_from   varchar(10),
