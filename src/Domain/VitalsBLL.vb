@@ -1,5 +1,4 @@
 Imports Npgsql
-Imports Cylaza.Mediware.CAS.Core
 
 Namespace Cylaza.Mediware.CAS.Domain
     ''' <summary>The normal ranges of the vital signs and the nursing station's parameters.</summary>
