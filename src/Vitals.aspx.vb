@@ -140,19 +140,19 @@ Public Class NS_Vitals
                 CType(ctrl.FindControl("txtTemp"), HtmlInputText).Attributes.Add("data-unit", IIf(hoDto.DefaultUnitOfTemp = "F", "<sup>o</sup>F", "<sup>o</sup>C"))
                 Dim min As Double
                 Dim max As Double
-                Dim maxAire As Double
-                Dim minAire As Double
+                Dim maxConverted As Double
+                Dim minConverted As Double
                 min = Val(_dt.Rows(0)("TEMP_NORM_MIN"))
                 max = Val(_dt.Rows(0)("TEMP_NORM_MAX"))
                 If min > 0 Then
-                    minAire = min * 9 / 5 + 32
+                    minConverted = min * 9 / 5 + 32
                 End If
                 If max > 0 Then
-                    maxAire = max * 9 / 5 + 32
+                    maxConverted = max * 9 / 5 + 32
                 End If
 
-                CType(ctrl.FindControl("txtTempFaren"), HtmlInputText).Attributes.Add("data-min", Val(minAire))
-                CType(ctrl.FindControl("txtTempFaren"), HtmlInputText).Attributes.Add("data-max", Val(maxAire))
+                CType(ctrl.FindControl("txtTempFaren"), HtmlInputText).Attributes.Add("data-min", Val(minConverted))
+                CType(ctrl.FindControl("txtTempFaren"), HtmlInputText).Attributes.Add("data-max", Val(maxConverted))
                 CType(ctrl.FindControl("txtTempFaren"), HtmlInputText).Attributes.Add("data-unit", "<sup>o</sup>F")
 
 
@@ -162,21 +162,21 @@ Public Class NS_Vitals
                 CType(ctrl.FindControl("txtTempFaren"), HtmlInputText).Attributes.Add("data-unit", "<sup>o</sup>F")
                 Dim min As Double
                 Dim max As Double
-                Dim maxAire As Double
-                Dim minAire As Double
+                Dim maxConverted As Double
+                Dim minConverted As Double
 
                 min = Val(_dt.Rows(0)("TEMP_NORM_MIN"))
                 max = Val(_dt.Rows(0)("TEMP_NORM_MAX"))
                 If min > 0 Then
-                    minAire = Math.Round((min - 32) / 1.8, 2)
+                    minConverted = Math.Round((min - 32) / 1.8, 2)
                 End If
                 If max > 0 Then
-                    maxAire = Math.Round((max - 32) / 1.8, 2)
+                    maxConverted = Math.Round((max - 32) / 1.8, 2)
                 End If
 
 
-                CType(ctrl.FindControl("txtTemp"), HtmlInputText).Attributes.Add("data-min", Val(minAire))
-                CType(ctrl.FindControl("txtTemp"), HtmlInputText).Attributes.Add("data-max", Val(maxAire))
+                CType(ctrl.FindControl("txtTemp"), HtmlInputText).Attributes.Add("data-min", Val(minConverted))
+                CType(ctrl.FindControl("txtTemp"), HtmlInputText).Attributes.Add("data-max", Val(maxConverted))
                 CType(ctrl.FindControl("txtTemp"), HtmlInputText).Attributes.Add("data-unit", "<sup>o</sup>C")
 
 
