@@ -672,7 +672,7 @@ Public Class NS_Vitals
         Dim strPCO2 As String = ""
         Dim strSysBP As String = ""
         Dim strDiaBP As String = ""
-        Dim strHCO2 As String = ""
+        Dim strHCO3 As String = ""
         Dim strRBS As String = ""
         Dim strFhs As String = ""
         Dim strCvp As String = ""
@@ -686,9 +686,9 @@ Public Class NS_Vitals
         Dim whr As String = ""
         objGenFun.CheckSession()
         dtscreen = ipBLL.GetDataForNursingStationVitals(paramData("IpNO"), 10, paramData("Callfrom"))
-        objGenFun.ConvertToDate(paramData("FromDate"), toDate, "dd/MM/yyyy")
-        objGenFun.ConvertToDate(paramData("ToDate"), fromDate, "dd/MM/yyyy")
-        whr = "VTD_DATE >= '" & toDate & "' and VTD_DATE < '" & fromDate.AddDays(1) & "'"
+        objGenFun.ConvertToDate(paramData("FromDate"), fromDate, "dd/MM/yyyy")
+        objGenFun.ConvertToDate(paramData("ToDate"), toDate, "dd/MM/yyyy")
+        whr = "VTD_DATE >= '" & fromDate & "' and VTD_DATE < '" & toDate.AddDays(1) & "'"
         Dim dr() As DataRow = dtscreen.Select(whr)
         If dr.Count > 0 Then
             Dim dtscreen1 As DataTable = dr.CopyToDataTable
@@ -727,7 +727,7 @@ Public Class NS_Vitals
                 End If
 
                 If paramData("HCO2") = "True" Then
-                    strHCO2 = "<dataset seriesName='HCO3(%)' color='FFCC66'>"
+                    strHCO3 = "<dataset seriesName='HCO3(%)' color='FFCC66'>"
                 End If
                 If paramData("CVP") = "True" Then
                     strCvp = "<dataset seriesName='CVP(mm/H2O)' color='0033FF'>"
@@ -772,7 +772,7 @@ Public Class NS_Vitals
                     End If
 
                     If paramData("HCO2") = "True" Then
-                        strHCO2 += "<set value='" & rowVitalData("HCO3") & "' /> "
+                        strHCO3 += "<set value='" & rowVitalData("HCO3") & "' /> "
                     End If
                     If paramData("CVP") = "True" Then
                         strCvp += "<set value='" & rowVitalData("CVP") & "' /> "
@@ -820,7 +820,7 @@ Public Class NS_Vitals
                 End If
 
                 If paramData("HCO2") = "True" Then
-                    strHCO2 += "</dataset>"
+                    strHCO3 += "</dataset>"
                 End If
 
                 If paramData("CVP") = "True" Then
@@ -835,7 +835,7 @@ Public Class NS_Vitals
                 If paramData("RBS") = "True" Then
                     strRBS += "</dataset>"
                 End If
-                strBSTemp.Append(strTemp & strPulse & strResp & strSysBP & strDiaBP & strSpo2 & strPCO2 & strETCO2 & strHCO2 & strCvp & strPH & strFhs & strRBS & "</chart>")
+                strBSTemp.Append(strTemp & strPulse & strResp & strSysBP & strDiaBP & strSpo2 & strPCO2 & strETCO2 & strHCO3 & strCvp & strPH & strFhs & strRBS & "</chart>")
             End If
         End If
         xmlResp = strBSTemp.ToString
