@@ -679,7 +679,6 @@ Public Class NS_Vitals
         Dim strSpo2 As String = ""
         Dim strETCO2 As String = ""
         Dim strBSTemp As StringBuilder = New StringBuilder
-        Dim xmlResp As String
         Dim rowVitalData As DataRow
         Dim toDate As Date
         Dim fromDate As Date
@@ -838,8 +837,7 @@ Public Class NS_Vitals
                 strBSTemp.Append(strTemp & strPulse & strResp & strSysBP & strDiaBP & strSpo2 & strPCO2 & strETCO2 & strHCO3 & strCvp & strPH & strFhs & strRBS & "</chart>")
             End If
         End If
-        xmlResp = strBSTemp.ToString
-        Return xmlResp
+        Return strBSTemp.ToString
     End Function
 
     Protected Sub rptVitals1_Load(sender As Object, e As EventArgs) Handles rptVitals1.Load
