@@ -330,7 +330,7 @@ Public Class NS_Vitals
                     Exit Sub
                 End If
             End If
-            _vitalDto.Temperatue = Val(CType(ctrl.FindControl("txtTemp"), HtmlInputText).Value)
+            _vitalDto.Temperature = Val(CType(ctrl.FindControl("txtTemp"), HtmlInputText).Value)
             _vitalDto.Pulse = Val(CType(ctrl.FindControl("txtPulse"), HtmlInputText).Value)
             _vitalDto.Respiration = Val(CType(ctrl.FindControl("txtResp"), HtmlInputText).Value)
             _vitalDto.SBP = Val(CType(ctrl.FindControl("txtSbp"), HtmlInputText).Value)

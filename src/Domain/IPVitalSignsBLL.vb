@@ -37,7 +37,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                 New NpgsqlParameter("slno", CInt(Val(slno))), New NpgsqlParameter("vtdDate", NpgsqlTypes.NpgsqlDbType.Timestamp) With {.Value = vitalDate},
                 New NpgsqlParameter("ipNo", dto.IpNo), New NpgsqlParameter("usCode", dto.UserCode), New NpgsqlParameter("hoCode", dto.MultiHospitalCode),
                 New NpgsqlParameter("doCode", dto.DoCode), New NpgsqlParameter("dataFrom", dto.DataFrom), New NpgsqlParameter("callFrom", callFrom),
-                New NpgsqlParameter("temperature", dto.Temperatue), New NpgsqlParameter("pulse", dto.Pulse), New NpgsqlParameter("respiration", dto.Respiration),
+                New NpgsqlParameter("temperature", dto.Temperature), New NpgsqlParameter("pulse", dto.Pulse), New NpgsqlParameter("respiration", dto.Respiration),
                 New NpgsqlParameter("sbp", dto.SBP), New NpgsqlParameter("dbp", dto.DBP), New NpgsqlParameter("spo2", dto.SPO2),
                 New NpgsqlParameter("weight", dto.Weight), New NpgsqlParameter("height", dto.Height), New NpgsqlParameter("bmi", dto.BMI),
                 New NpgsqlParameter("fio2", dto.FiO2), New NpgsqlParameter("etco2", dto.ETCO2), New NpgsqlParameter("pco2", dto.PCO2),

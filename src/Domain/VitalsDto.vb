@@ -5,7 +5,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         ''' <summary>True when the user chose the entry's date; otherwise it is dated when saved.</summary>
         Public Property haveDate As Boolean
         ''' <summary>Temperature in degrees Celsius.</summary>
-        Public Property Temperatue As Double
+        Public Property Temperature As Double
         Public Property Pulse As Double
         Public Property Respiration As Double
         Public Property SBP As Double
