@@ -151,8 +151,8 @@ Public Class NS_Vitals
                     maxConverted = max * 9 / 5 + 32
                 End If
 
-                CType(ctrl.FindControl("txtTempFaren"), HtmlInputText).Attributes.Add("data-min", Val(minConverted))
-                CType(ctrl.FindControl("txtTempFaren"), HtmlInputText).Attributes.Add("data-max", Val(maxConverted))
+                CType(ctrl.FindControl("txtTempFaren"), HtmlInputText).Attributes.Add("data-min", minConverted)
+                CType(ctrl.FindControl("txtTempFaren"), HtmlInputText).Attributes.Add("data-max", maxConverted)
                 CType(ctrl.FindControl("txtTempFaren"), HtmlInputText).Attributes.Add("data-unit", "<sup>o</sup>F")
 
 
@@ -175,8 +175,8 @@ Public Class NS_Vitals
                 End If
 
 
-                CType(ctrl.FindControl("txtTemp"), HtmlInputText).Attributes.Add("data-min", Val(minConverted))
-                CType(ctrl.FindControl("txtTemp"), HtmlInputText).Attributes.Add("data-max", Val(maxConverted))
+                CType(ctrl.FindControl("txtTemp"), HtmlInputText).Attributes.Add("data-min", minConverted)
+                CType(ctrl.FindControl("txtTemp"), HtmlInputText).Attributes.Add("data-max", maxConverted)
                 CType(ctrl.FindControl("txtTemp"), HtmlInputText).Attributes.Add("data-unit", "<sup>o</sup>C")
 
 
@@ -473,7 +473,7 @@ Public Class NS_Vitals
 
                     Dim Temc As Double
                     Dim Temf As Double
-                    Temc = IIf(dtVital(0)("Temperature") = 0, 0, dtVital(0)("Temperature"))
+                    Temc = dtVital(0)("Temperature")
 
                     Dim ctrl As Control = rptVitals1.Controls(0).Controls(0)
                     CType(ctrl.FindControl("txtTemp"), HtmlInputText).Value = IIf(dtVital(0)("Temperature") = 0, "", dtVital(0)("Temperature"))
@@ -511,7 +511,7 @@ Public Class NS_Vitals
                     CType(ctrl.FindControl("txtAbdominalGirth"), HtmlInputText).Value = IIf(dtVital(0)("AbdomGirth") = 0, "", dtVital(0)("AbdomGirth"))
                     CType(ctrl.FindControl("txtPaO2"), HtmlInputText).Value = IIf(dtVital(0)("PaO2") = 0, "", dtVital(0)("PaO2"))
                     CType(ctrl.FindControl("txtGSCscore"), HtmlInputText).Value = IIf(dtVital(0)("GSCscore") = 0, "", dtVital(0)("GSCscore"))
-                    CType(ctrl.FindControl("chkBowelWash"), HtmlInputCheckBox).Checked = CBool(IIf(dtVital(0)("BowelWash") = "Y", True, False))
+                    CType(ctrl.FindControl("chkBowelWash"), HtmlInputCheckBox).Checked = dtVital(0)("BowelWash") = "Y"
 
                     ctrl = Nothing
                 End If
@@ -585,7 +585,7 @@ Public Class NS_Vitals
                     CType(ctrl.FindControl("txtPaO2"), HtmlInputText).Value = IIf(dtVital(0)("PaO2") = 0, "", dtVital(0)("PaO2"))
                     CType(ctrl.FindControl("txtGSCscore"), HtmlInputText).Value = IIf(dtVital(0)("GSCscore") = 0, "", dtVital(0)("GSCscore"))
 
-                    CType(ctrl.FindControl("chkBowelWash"), HtmlInputCheckBox).Checked = CBool(IIf(dtVital(0)("BowelWash") = "Y", True, False))
+                    CType(ctrl.FindControl("chkBowelWash"), HtmlInputCheckBox).Checked = dtVital(0)("BowelWash") = "Y"
                     Dim strDate As String = ""
                     strDate = objGenFunction.GetDateString(dtVital(0)("VTD_DATE"), "dd/MM/yyyy hh:mm tt")
                     CType(ctrl.FindControl("txtDate2"), HtmlInputText).Value = strDate
@@ -625,10 +625,10 @@ Public Class NS_Vitals
         If (e.Item.ItemType = ListItemType.AlternatingItem Or e.Item.ItemType = ListItemType.Item) Then
             objGenFunc.ConvertToDate(CType(e.Item.FindControl("hidDate"), HtmlInputHidden).Value, datVital, "dd/MM/yyyy hh:mm tt")
             If datVital >= Date.Now.AddHours(Session("HospitalTime") * -1) Then
-                CType(e.Item.FindControl("imgEdit"), Control).Visible = True
+                e.Item.FindControl("imgEdit").Visible = True
 
             Else
-                CType(e.Item.FindControl("imgEdit"), Control).Visible = False
+                e.Item.FindControl("imgEdit").Visible = False
             End If
 
 
@@ -643,10 +643,10 @@ Public Class NS_Vitals
         If (e.Item.ItemType = ListItemType.AlternatingItem Or e.Item.ItemType = ListItemType.Item) Then
             objGenFunc.ConvertToDate(CType(e.Item.FindControl("hidDate"), HtmlInputHidden).Value, datVital, "dd/MM/yyyy hh:mm tt")
             If datVital >= Date.Now.AddHours(Session("HospitalTime") * -1) Then
-                CType(e.Item.FindControl("imgEdit"), Control).Visible = True
+                e.Item.FindControl("imgEdit").Visible = True
 
             Else
-                CType(e.Item.FindControl("imgEdit"), Control).Visible = False
+                e.Item.FindControl("imgEdit").Visible = False
             End If
             If CType(e.Item.FindControl("hidBowelWash"), HtmlInputHidden).Value = "Y" Then
                 CType(e.Item.FindControl("chkBowelWashing"), HtmlInputCheckBox).Checked = True
