@@ -278,7 +278,6 @@ Public Class NS_Vitals
     Private Sub SaveVital()
         Dim ipBLL As New IPVitalSignsBLL
         Dim objGenFunc As New GenFunction
-        Dim sMessage As String = ""
         _vitalDto.VitalDate = Nothing
         Try
             Dim bResult As Boolean
@@ -450,16 +449,12 @@ Public Class NS_Vitals
     Protected Sub rptVitals1_ItemCommand(source As Object, e As RepeaterCommandEventArgs) Handles rptVitals1.ItemCommand
         Try
             Dim dt As New DataTable
-            Dim dt1 As New DataTable
-            Dim objDBFunction As New ClassDbFunctions
-            Dim inBLL As New Cylaza.Mediware.CAS.Domain.InPatientBLL
             Dim ipBLL As New Cylaza.Mediware.CAS.Domain.IPVitalSignsBLL
             Dim dtVital As DataRow()
             Dim objGenFunction As New GenFunction
             If e.CommandName = "EditRow" Then
                 Me.hdnChanged.Value = 0
                 Dim hidNaCode As HtmlInputHidden = CType(rptVitals1.Items(e.Item.ItemIndex).FindControl("hidNaCode"), HtmlInputHidden)
-                Dim str As String = ""
                 dt = ipBLL.GetDataForNursingStationVitals(Request("IpNo"), 10, hidCallFrom.Value)
                 dtVital = dt.Select(" VT_SLNO='" & e.CommandArgument.ToString() & "' AND US_CODE='" & hidNaCode.Value & "' ")
                 If dtVital.Length > 0 Then
@@ -541,9 +536,6 @@ Public Class NS_Vitals
         Try
 
             Dim dt As New DataTable
-            Dim dt1 As New DataTable
-            Dim objDBFunction As New ClassDbFunctions
-            Dim inBLL As New Cylaza.Mediware.CAS.Domain.InPatientBLL
             Dim ipBLL As New Cylaza.Mediware.CAS.Domain.IPVitalSignsBLL
 
             Dim dtVital As DataRow()
@@ -552,7 +544,6 @@ Public Class NS_Vitals
             If e.CommandName = "EditRow" Then
                 Me.hdnChanged.Value = 0
                 Dim hidNaCode As HtmlInputHidden = CType(rptVitals2.Items(e.Item.ItemIndex).FindControl("hidNaCode"), HtmlInputHidden)
-                Dim str As String = ""
                 dt = ipBLL.GetDataForNursingStationVitals(Request("IpNo"), 10, hidCallFrom.Value)
                 dtVital = dt.Select(" VT_SLNO='" & e.CommandArgument.ToString() & "' AND US_CODE='" & hidNaCode.Value & "' ")
                 If dtVital.Length > 0 Then
